@@ -35,7 +35,7 @@ Module Common
                             MsgBox("This software is not registered yet!" & vbLf _
                                    & "You can run it for evaluation 50 times only." & vbLf _
                                    & "Then it will become a Demo")
-                            Dim strBuff As String = ""
+                            Dim strBuff As String = Space(56)
                             strBuff = Mid(strBuff, 1, 56) & "p" & Mid(strBuff, 58)
                             h1 = FreeFile()
                             FileOpen(h1, AdvanceFileName, OpenMode.Binary, OpenAccess.Default, OpenShare.Default)
@@ -197,6 +197,9 @@ Module Common
                         End If
                     Else
                         I = InStrRev(Prm.SourceFileName, "\")
+                        If I <= 0 Then
+                            I = InStrRev(Prm.SourceFileName, "/")
+                        End If
                         m_TargetFileName = Mid(Prm.SourceFileName, 1, I) & Value
                     End If
                 Catch ex As Exception
@@ -297,7 +300,7 @@ Module Common
             Get
                 If m_SourceFileName = "" Then Return ""
                 Dim I As Integer
-                I = InStr(m_SourceFileName, ".")
+                I = InStrRev(m_SourceFileName, ".")
                 Return UCase(Mid(m_SourceFileName, I + 1))
             End Get
         End Property
