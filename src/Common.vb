@@ -132,6 +132,7 @@ Module Common
                         ErFlag = True
                     End If
                 Catch ex As Exception
+                    ErFlag = True
                     Console.WriteLine(ex.Message)
                 End Try
             End Set
@@ -143,13 +144,13 @@ Module Common
             End Get
             Set(ByVal Value As String)
                 Value = Replace(Trim(Value), "'", "")
-                If Value.Chars(0) = "[" And Value.Chars(Value.Length - 1) = "]" Then
+                If Left(Value, 1) = "[" And Right(Value, 1) = "]" Then
                     Value = Value.Substring(1, Value.Length - 2)
                 End If
                 m_SourceTblName_Num = Value
                 If Prm.SourceTypeName = "XLS" Then
                     If Prm.FastXls = "YES" Then
-                        If Value.Substring(Value.Length - 1, 1) <> "$" Then
+                        If Value <> "" And Right(Value, 1) <> "$" Then
                             m_SourceTblName_Num = Value & "$"
                         End If
                     Else
