@@ -12,13 +12,11 @@ Public Class RegForm
         ' Only a True result sets Registered and closes the dialog; otherwise it stays open with
         ' focus on the code box for another try.
         If CurSession.TrySaveCode(TBoxUser.Text, TBoxCode.Text) Then
-            Dim str As String = "You are registered successfuly!"
-            MsgBox(str)
+            MsgBox("You are registered successfuly!")
             Registered = True
             Me.Close()
         Else
-            Dim str As String = "Sorry! Secure code is not correct." + vbLf + "Try again!"
-            MsgBox(str)
+            MsgBox("Sorry! Secure code is not correct." + vbLf + "Try again!")
             TBoxCode.Focus()
         End If
 
@@ -41,8 +39,7 @@ Public Class RegForm
             System.Diagnostics.Process.Start("http://www.converter-vendor.example/XMLConverterCmd.htm")
             Me.Close()
         Catch ex As Exception
-            Dim str As String = "Internet connection problem!"
-            MsgBox(str)
+            MsgBox("Internet connection problem!")
         End Try
     End Sub
 
@@ -52,8 +49,7 @@ Public Class RegForm
             System.Diagnostics.Process.Start("mailto:support@converter-vendor.example?subject=XML Converter feedback&body=Hello Obdaren,")
             Me.Close()
         Catch ex As Exception
-            Dim str As String = "Internet connection problem!"
-            MsgBox(str)
+            MsgBox("Internet connection problem!")
         End Try
     End Sub
 
